@@ -133,7 +133,9 @@ Public Class PDIU
                     Dim statementIndexOf As Integer = tline.IndexOf(" user=replication_user password=")
                     Dim HoststatementIndexOf As Integer = tline.IndexOf("host=")
 
-                    Dim PBIPAddress As String = FirstWords(tline.Substring(HoststatementIndexOf + 5, statementIndexOf), 1)
+                    ' The text after host= up to and including the space before user=, so
+                    ' FirstWords finds the space that ends the address.
+                    Dim PBIPAddress As String = FirstWords(tline.Substring(HoststatementIndexOf + 5, statementIndexOf - HoststatementIndexOf - 4), 1)
                     PBIPAddress = PBIPAddress.Trim
                     Dim PBFirstChar As Char = PBIPAddress.First
 
@@ -214,8 +216,8 @@ Public Class PDIU
         ' Used to name the backup file BackupDB-<timestamp>.pdb.
         Dim myDateString As String = myDate.ToString("yyyyMMddhhmmss")
         ' Base count of six steps: backup, stop, restore, upgrade, clean and start. Each optional
-        ' step adds one and skipping the backup removes one. With backup on and no mode options,
-        ' the last update is 6/6 = 100.
+        ' step adds one. A skipped backup still makes its progress update, so it stays counted and
+        ' the last update is always stepNo/stepNo = 100.
         Dim stepNo As Integer = 6
         Dim step1 As Integer = 1
 
@@ -247,10 +249,6 @@ Public Class PDIU
 
         If optionMakeStandalone.Checked Then
             stepNo += 1
-        End If
-
-        If optionDoNotBackup.Checked Then
-            stepNo -= 1
         End If
 
 
