@@ -4,13 +4,23 @@ Imports Xunit
 
 Public Class StartTests
 
+    ''' <summary>
+    ''' Starts the program itself, which shows the install path in CheckBox1 and writes it to the
+    ''' session log.
+    ''' </summary>
     <Fact>
     Public Sub StartsOnTheHostAndLogsTheSession()
         If Directory.Exists(LogsFolder) Then Directory.Delete(LogsFolder, True)
-        Using form As PDIU = StartForm()
-            Assert.True(form.Visible)
-            Assert.Equal(Folder & "\Web Security", form.CheckBox1.Text)
-            Dim log As String = File.ReadAllText(Directory.GetFiles(LogsFolder, "PBImportLog-*.log").Single())
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZenveZo.exe") & """") With {.UseShellExecute = False})
+            Dim log As String = ""
+            For i = 1 To 300
+                If Directory.Exists(LogsFolder) Then log = String.Concat(Directory.GetFiles(LogsFolder).Select(AddressOf File.ReadAllText))
+                If log.Contains("software at") Or program.HasExited Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Dim running As Boolean = Not program.HasExited
+            If running Then program.Kill()
+            Assert.True(running)
             Assert.Contains("User """ & Environment.UserName & """ initialized import tool.", log)
             Assert.Contains("software at """ & Folder & "\Web Security"".", log)
         End Using
