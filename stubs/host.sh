@@ -15,10 +15,10 @@ install="$dir/Web Security"
 # Each key is a folder, in lower case, holding its values.
 value() { printf '<value name="%s" type="string">%s</value>\n' "$1" "$2"; }
 key="$dir/registry/LocalMachine/software/websense"
-mkdir -p "$key" "$dir/registry/LocalMachine/system/currentcontrolset/services/websensepolicybroker"
+broker="$dir/registry/LocalMachine/system/currentcontrolset/services/websensepolicybroker"
+mkdir -p "$key" "$broker"
 { echo '<values>'; value InstallPath "$dir\\Web Security"; value ProductVersion "$version"; echo '</values>'; } >"$key/values.xml"
-{ echo '<values>'; value DisplayName "Policy Broker"; echo '</values>'; } \
-  >"$dir/registry/LocalMachine/system/currentcontrolset/services/websensepolicybroker/values.xml"
+{ echo '<values>'; value DisplayName "Policy Broker"; echo '</values>'; } >"$broker/values.xml"
 
 # Mono looks a relative name with backslashes up as a file whose name holds them, then runs the
 # file at the path with slashes: each tool stands at the latter, with a link of the former name.
