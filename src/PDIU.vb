@@ -22,7 +22,7 @@ Public Class PDIU
     Dim PolicyBrokerReplicationServers() As String
     Dim PolicyBrokerReplicationServersElements As Integer = 0
 
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Long, ByVal Operation As String, ByVal Filename As String, Optional ByVal Parameters As String = "", Optional ByVal Directory As String = "", Optional ByVal WindowStyle As Long = 2) As Long
+    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As IntPtr, ByVal Operation As String, ByVal Filename As String, Optional ByVal Parameters As String = "", Optional ByVal Directory As String = "", Optional ByVal WindowStyle As Integer = 2) As IntPtr
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
 
@@ -50,7 +50,7 @@ Public Class PDIU
 
     End Sub
     Private Sub OpenFileDialog1_FileOk(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog1.FileOk
-        OpenFileDialog1.OpenFile()
+        OpenFileDialog1.OpenFile().Close()
         TextBox1.Text = OpenFileDialog1.FileName.ToString
 
         ProgressLabel.Text = "Opening " & TextBox1.Text & "."
@@ -214,7 +214,7 @@ Public Class PDIU
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Dim myDate As Date = DateTime.Now
         ' Used to name the backup file BackupDB-<timestamp>.pdb.
-        Dim myDateString As String = myDate.ToString("yyyyMMddhhmmss")
+        Dim myDateString As String = myDate.ToString("yyyyMMddHHmmss")
         ' Base count of six steps: backup, stop, restore, upgrade, clean and start. Each optional
         ' step adds one. A skipped backup still makes its progress update, so it stays counted and
         ' the last update is always stepNo/stepNo = 100.
@@ -487,7 +487,7 @@ Public Class PDIU
             End If
             If Read_Output = True Then
                 Process_Output = Process_Execute.StandardOutput.ReadToEnd
-                Process_OutputErr = Process_Execute.StandardOutput.ReadToEnd
+                Process_OutputErr = Process_Execute.StandardError.ReadToEnd
                 If Process_Output IsNot Nothing Then Return Process_Output
                 If Process_OutputErr IsNot Nothing Then Return Process_OutputErr
             End If

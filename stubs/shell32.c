@@ -5,8 +5,8 @@
 #include <stdint.h>
 #include <stdio.h>
 
-int64_t ShellExecuteA(int64_t hWnd, const char *operation, const char *file, const char *parameters,
-                      const char *directory, int64_t windowStyle)
+intptr_t ShellExecuteA(intptr_t hWnd, const char *operation, const char *file, const char *parameters,
+                       const char *directory, int windowStyle)
 {
     FILE *log = fopen("calls.log", "a");
     if (log == NULL)
