@@ -28,7 +28,7 @@ Public Class PDIU
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PDIU_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Websense", "InstallPath", Nothing) Is Nothing Then
             MsgBox("This is not a Forcepoint Web Security server.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error")
             Close()
@@ -504,7 +504,7 @@ Public Class PDIU
     ''' <summary>
     ''' The password boxes are shown only while the primary option is checked.
     ''' </summary>
-    Private Sub CheckBox2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optionPrimaryBroker.CheckedChanged
+    Private Sub optionPrimaryBroker_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optionPrimaryBroker.CheckedChanged
         If optionPrimaryBroker.Checked Then
             txtPassword1.Visible = True
             txtPassword2.Visible = True
@@ -525,7 +525,7 @@ Public Class PDIU
         OpenUrl("http://www.forcepoint.com")
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged_1(sender As System.Object, e As System.EventArgs) Handles optionMakeStandalone.CheckedChanged
+    Private Sub optionMakeStandalone_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optionMakeStandalone.CheckedChanged
 
     End Sub
 
