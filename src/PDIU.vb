@@ -95,12 +95,12 @@ Public Class PDIU
                 ' Lines that mention Globals or contain "Name"=' are skipped, so only the version
                 ' line counts. Every matching line rewrites the label, so the last match wins.
                 If System.Text.RegularExpressions.Regex.IsMatch(tline, "\b" & System.Text.RegularExpressions.Regex.Escape("Version") & "\b") And
-                            tLine.Contains("Globals") = False And tLine.Contains(Chr(34) & "Name" & Chr(34) & "='") = False Then
+                            tline.Contains("Globals") = False And tline.Contains(Chr(34) & "Name" & Chr(34) & "='") = False Then
 
-                    Dim statementIndexOf As Integer = tLine.IndexOf("Version")
+                    Dim statementIndexOf As Integer = tline.IndexOf("Version")
                     ' Keeps the text after the seven characters of "Version", then drops any
                     ' literal \N and trims. For example "Version\t8.5.4\t\N" gives 8.5.4.
-                    Dim VersionInstalledtoGet As String = tLine.Substring(statementIndexOf + 7, (tLine.Length - statementIndexOf) - 7)
+                    Dim VersionInstalledtoGet As String = tline.Substring(statementIndexOf + 7, (tline.Length - statementIndexOf) - 7)
                     VersionInstalledtoGet = VersionInstalledtoGet.Replace("\N", "")
                     VersionInstalledtoGet = VersionInstalledtoGet.Trim
 
@@ -150,8 +150,8 @@ Public Class PDIU
         If PolicyBrokerReplicationServersElements > 0 Then
             optionMakeStandalone.Enabled = True
             optionMakeStandalone.Checked = True
-            Dim PBRAarrayList As String = String.Join(",", PolicyBrokerReplicationServers)
-            UpdateProgressLabel("Policy Database imported is associated with IP address(es) [" & PBRAarrayList & "]. The database will be set to standalone after import. Uncheck the option 'Remove Policy Broker Replication from imported file' to leave as is. ")
+            Dim PBRArrayList As String = String.Join(",", PolicyBrokerReplicationServers)
+            UpdateProgressLabel("Policy Database imported is associated with IP address(es) [" & PBRArrayList & "]. The database will be set to standalone after import. Uncheck the option 'Remove Policy Broker Replication from imported file' to leave as is. ")
         Else
             optionMakeStandalone.Enabled = False
             optionMakeStandalone.Checked = False
