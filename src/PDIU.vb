@@ -51,7 +51,7 @@ Public Class PDIU
     End Sub
     Private Sub OpenFileDialog1_FileOk(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog1.FileOk
         OpenFileDialog1.OpenFile().Close()
-        TextBox1.Text = OpenFileDialog1.FileName.ToString
+        TextBox1.Text = OpenFileDialog1.FileName
 
         ProgressLabel.Text = "Opening " & TextBox1.Text & "."
         AddText(ProgressLabel.Text)
@@ -212,9 +212,8 @@ Public Class PDIU
 
     End Sub
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-        Dim myDate As Date = DateTime.Now
         ' Used to name the backup file BackupDB-<timestamp>.pdb.
-        Dim myDateString As String = myDate.ToString("yyyyMMddHHmmss")
+        Dim myDateString As String = DateTime.Now.ToString("yyyyMMddHHmmss")
         ' Base count of six steps: backup, stop, restore, upgrade, clean and start. Each optional
         ' step adds one. A skipped backup still makes its progress update, so it stays counted and
         ' the last update is always stepNo/stepNo = 100.
